@@ -118,11 +118,11 @@ Public Class BigNumber
                     End If
                 Else
                     ' No decimal point on either side, so the longer number without leading zeros
-                    ' is larger.
+                    ' is larger, or smaller when both are negative.
                     If Num1.TrimStart("0").Length > Num2.TrimStart("0").Length Then
-                        Return True
+                        Return Not blnBothNegative
                     ElseIf Num1.TrimStart("0").Length < Num2.TrimStart("0").Length Then
-                        Return False
+                        Return blnBothNegative
                     Else
                         For ForCount As Long = 1 To Num1.Length
                             Dim Byte1 As Byte = QVal(Num1.Substring(ForCount - 1, 1))
@@ -531,20 +531,20 @@ BeginDP:
     Public Function TruthTableAdd(ByVal Bit1 As Boolean, ByVal Bit2 As Boolean) As BitArrayContinuous
         If Bit1 = True And Bit2 = True Then
             'return 1 with carryover
-            Dim NewBitArrayWithBit1 As New BitArrayContinuous(1)
+            Dim NewBitArrayWithBit1 As New BitArrayContinuous(2)
             ' Both bits set gives binary 10: bit 0 clear, bit 1 set.
             NewBitArrayWithBit1.Exposed.Set(0, False)
             NewBitArrayWithBit1.Exposed.Set(1, True)
             Return NewBitArrayWithBit1
         ElseIf Bit1 = True And Bit2 = False Or Bit1 = False And Bit2 = True Then
             'return one
-            Dim NewBitArrayWithBit1 As New BitArrayContinuous(0)
+            Dim NewBitArrayWithBit1 As New BitArrayContinuous(1)
             NewBitArrayWithBit1.Exposed.Set(0, True)
             Return NewBitArrayWithBit1
 
         Else 'Both false
             'return 0
-            Dim NewBitArrayWithoutBit1 As New BitArrayContinuous(0)
+            Dim NewBitArrayWithoutBit1 As New BitArrayContinuous(1)
             Return NewBitArrayWithoutBit1
         End If
     End Function

@@ -362,8 +362,8 @@ Public Class CopiousDigitus
             Count = 0
             Index = InStr(Num, ".")
             ' Index is the 1-based position of the point, 0 if none. The loop walks right to left
-            ' and stops before a leading minus. Only digits left of the point are counted, so
-            ' "1234567.89" becomes "1,234,567.89".
+            ' and stops before a leading minus, which is put back after it. Only digits left of the
+            ' point are counted, so "1234567.89" becomes "1,234,567.89".
             For i As Long = Num.Length To IIf(Strings.Left(Num, 1) = "-", 2, 1) Step -1
                 If Count = 3 Then
                     Result = "," & Result
@@ -373,6 +373,7 @@ Public Class CopiousDigitus
                 Result = Mid(Num, i, 1) & Result
             Next
             If Strings.Left(Result, 1) = "," Then Result = Mid(Result, 2)
+            If Strings.Left(Num, 1) = "-" Then Result = "-" & Result
             Return Result
         Catch
             ' On any failure the number comes back without separators.
@@ -462,7 +463,7 @@ Public Class CopiousDigitus
             ElseIf negationl And negationr Then
                 currentl = txtLOperand.Text
                 currentr = txtROperand.Text
-                txtTextResult.Text = "-" & IfComma(bm.SubtractNumbers(txtLOperand.Text, txtROperand.Text))
+                txtTextResult.Text = IfComma(bm.SubtractNumbers(txtROperand.Text, txtLOperand.Text))
                 txtLOperand.Text = "-" & currentl
                 txtROperand.Text = "-" & currentr
             ElseIf Not negationl And negationr Then

@@ -87,16 +87,16 @@ Public Class IOBitReader
             Dim JSBP As Int64
 
             'Ok, I want to masively bit shift into position.
-            ' I will move to the next byte, then determine
-            ' where in my bit shift stream I belong.
-            JSBP = Int(SeekPos / 8) + 1
+            ' I will move to the byte that holds the bit, drop the cached byte so ReadBit reads
+            ' this one, then determine where in my bit shift stream I belong.
+            JSBP = Int(SeekPos / 8)
             FileStream.Seek(JSBP, SeekOffset)
             _BytePosition = FileStream.Position
+            mLastBytePosRead = -1
 
-            _BitRank = 8 - (JSBP * 2 - SeekPos)
-            ' A rank outside 0..7 falls back to the first bit of a byte in the current order.
-            If _BitRank < 0 Or _BitRank > 7 Then _
-                                               _BitRank = IIf(BitReadType = BitReadOrder.bro128to1, 7, 0)
+            _BitRank = SeekPos - JSBP * 8
+            ' The rank counts from the 1 bit, so the 128-to-1 order mirrors it (Xor 7 is 7 - rank).
+            If BitReadType = BitReadOrder.bro128to1 Then _BitRank = _BitRank Xor 7
             ' 0, 1 and 2 are SeekOrigin Begin, Current and End.
             If SeekOffset = 0 Then _BitPosition = SeekPos
             If SeekOffset = 1 Then _BitPosition = _BitPosition + SeekPos
@@ -168,7 +168,7 @@ Public Class IOBitReader
             Dim BA As New System.Collections.BitArray(NumberOfBits)
             Dim I As Int64 = 0
 
-            While FileStream.Position < FileStream.Length
+            While FileStream.Position < FileStream.Length Or mLastBytePosRead = FileStream.Position
                 BA(I) = ReadBit(True)
                 I += 1
                 If I >= NumberOfBits Then Exit While
@@ -191,7 +191,7 @@ Public Class IOBitReader
 
             Dim I As Int64 = 0
 
-            While FileStream.Position < FileStream.Length
+            While FileStream.Position < FileStream.Length Or mLastBytePosRead = FileStream.Position
                 BA(I) = ReadBit(True)
                 I += 1
                 If I >= NumberOfBits Then Exit While
@@ -321,11 +321,11 @@ Public Class BitArrayContinuous
     End Function
 
     ''' <summary>
-    ''' Unset bounds become Length - 1 and 1, and a BitLen outside 1..8 becomes 8. Chunks are read
+    ''' Unset bounds become Length and 1, and a BitLen outside 1..8 becomes 8. Chunks are read
     ''' from StartBit toward EndBit and prepended, and a zero chunk ends the string.
     ''' </summary>
     Public Function GetString(Optional ByVal StartBit As Int64 = -1, Optional ByVal EndBit As Int64 = -1, Optional ByVal BitLen As Integer = 8, Optional ByVal UseAlphaBit As Boolean = False) As String
-        If StartBit < 1 Then StartBit = Bits.Length - 1
+        If StartBit < 1 Then StartBit = Bits.Length
         If EndBit < 1 Then EndBit = 1
         If BitLen > 8 Or BitLen < 1 Then BitLen = 8
         Dim b As Byte

@@ -203,12 +203,12 @@ Public Class FileHelper
 
     End Function
     ''' <summary>
-    ''' Only a backslash counts as a separator. "C:\a\b.txt" gives "b.txt", and a path without one
-    ''' is returned whole.
+    ''' A backslash and the system's own separator count. "C:\a\b.txt" gives "b.txt", and a path
+    ''' without one is returned whole.
     ''' </summary>
     Public Function ParseFile(ByVal FullPath As String) As String
         Dim ipos As Integer
-        ipos = FullPath.LastIndexOf("\")
+        ipos = FullPath.LastIndexOfAny(New Char() {"\"c, System.IO.Path.DirectorySeparatorChar})
         If ipos > -1 Then
             ParseFile = FullPath.Substring(ipos + 1)
         Else
@@ -219,7 +219,7 @@ Public Class FileHelper
 
     Public Function ParseDir(ByVal FullPath As String) As String
         Dim ipos As Integer
-        ipos = FullPath.LastIndexOf("\")
+        ipos = FullPath.LastIndexOfAny(New Char() {"\"c, System.IO.Path.DirectorySeparatorChar})
         If ipos = -1 Then
             ParseDir = FullPath
         Else

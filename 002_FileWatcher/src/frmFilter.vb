@@ -142,6 +142,7 @@ Public Class frmFilter
         ParentKey = Registry.ClassesRoot
         Idx = 0
         KeyNames = ParentKey.GetSubKeyNames()
+        Array.Sort(KeyNames) 'sorted as on Windows, so Extensions follows the sorted lists
         Cursor = Cursors.WaitCursor
         For I = KeyNames.GetLowerBound(0) To KeyNames.GetUpperBound(0)
             If KeyNames(I).Substring(0, 1) = "." Then
