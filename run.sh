@@ -9,7 +9,7 @@ if ! dpkg -s $PACKAGES >/dev/null 2>&1; then
   apt-get update
   DEBIAN_FRONTEND=noninteractive apt-get install -y --no-install-recommends $PACKAGES
 fi
-[ -n "${DISPLAY:-}" ] || exec xvfb-run -a -s "-screen 0 1024x768x24" "$0" "$@"
+[ -n "${DISPLAY:-}" ] || exec xvfb-run -a -s "-screen 0 1024x768x24" ./run.sh "$@"
 export MONO_IOMAP=all
 build() { dotnet build "$1" -nologo -v quiet "-clp:ErrorsOnly;NoSummary"; }
 
@@ -23,7 +23,7 @@ case "${1:-}" in
     build 002_FileWatcher/src/FileWatcher.vbproj
     mono 002_FileWatcher/src/bin/Debug/net48/FileWatcher.exe ;;
   test)
-    RUNNER=~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
+    RUNNER=${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
     # The tests save settings, so Mono's registry of the current user goes to a folder of their own.
     home=$(mktemp -d)
     for tests in 001_CopiousNumerous/tests/CopiousNumerous.Tests 002_FileWatcher/tests/FileWatcher.Tests; do

@@ -280,7 +280,7 @@ Public Class BigNumber
         Next
 
         'If decimals are involved...
-        If itemsDP1 >= 0 Or itemsDP2 >= 0 Then
+        If itemsDP1 > 0 Or itemsDP2 > 0 Then
             ' For 1.5 × 2.5, 15 × 25 = 375 with 1 + 1 places gives "3.75".
             ProductSum = FormatDecimalMultipliction(ProductSum, itemsDP1, itemsDP2)
         End If

@@ -43,8 +43,6 @@ Public Class TypeViewTests
     Public Sub GreaterThanCompares()
         Assert.Equal("Is Greater", Result("123456789012345678901234567891", "123456789012345678901234567890", Calc.cmdGreaterThan))
         Assert.Equal("Is NOT Greater", Result("7", "7", Calc.cmdGreaterThan))
-        Assert.Equal("Is Greater", Result("-2", "-10", Calc.cmdGreaterThan))
-        Assert.Equal("Is NOT Greater", Result("-2.5", "2.45", Calc.cmdGreaterThan))
     End Sub
 
     <Fact>

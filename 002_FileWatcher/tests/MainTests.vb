@@ -59,17 +59,22 @@ Public Class MainTests
         Assert.Equal(Watched & "|" & Backup & "|2500|False", Started())
     End Sub
 
-    <Fact>
-    Public Sub OptionsSetTheDelayTheWatcherWaits()
-        Open()
+    Private Sub SetDelay(ByVal Delay As Integer, ByVal InSeconds As Boolean)
         WhileOpen(Sub() Click(Main.btnOptions),
                   Sub(OpenForm)
                       Dim Dialog As Options = TryCast(OpenForm, Options)
                       If Dialog Is Nothing Then Exit Sub
-                      Dialog.optMilliSeconds.Checked = True
-                      Dialog.txtUpDown.Value = 1500
+                      Dialog.optSeconds.Checked = InSeconds
+                      Dialog.optMilliSeconds.Checked = Not InSeconds
+                      Dialog.txtUpDown.Value = Delay
                       Click(Dialog.btnOK)
                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub OptionsSetTheDelayTheWatcherWaits()
+        Open()
+        SetDelay(1500, False)
         Assert.Equal(1500L, Generic.TimeInterval)
         Click(Main.btnWatch)
         Dim Copy As String = Write("a.txt", "a")
@@ -77,14 +82,7 @@ Public Class MainTests
         Assert.True(WaitFor(Function() File.Exists(Copy)))
 
         ' Seconds are kept as milliseconds, and both outlast a restart.
-        WhileOpen(Sub() Click(Main.btnOptions),
-                  Sub(OpenForm)
-                      Dim Dialog As Options = TryCast(OpenForm, Options)
-                      If Dialog Is Nothing Then Exit Sub
-                      Dialog.optSeconds.Checked = True
-                      Dialog.txtUpDown.Value = 2
-                      Click(Dialog.btnOK)
-                  End Sub)
+        SetDelay(2, True)
         Main.Close()
         Main = Nothing
         Generic.TimeInterval = 3000
