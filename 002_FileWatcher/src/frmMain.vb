@@ -65,7 +65,8 @@ Public Class frmMain
         Dim NewDir As String
         Dim SubDirs As String = Files.ParseSubDirs(txtWatch.Text, Files.ParseDir(FullPath))
         If SubDirs.Length > 0 Then
-            Files.MakeSubDir(txtBackup.Text, SubDirs, NewDir)
+            ' In parentheses, so MakeSubDir's ByRef RootDir leaves the text box as it was typed.
+            Files.MakeSubDir((txtBackup.Text), SubDirs, NewDir)
         Else
             NewDir = txtBackup.Text
         End If
@@ -79,7 +80,11 @@ Public Class frmMain
 
     Private Sub btnBackup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBackup.Click
         Dim XErrors As New ArrayList
-        Files.XCopy(txtWatch.Text, txtBackup.Text, Not Filter.Flag, True, ProgressBar1, XErrors)
+        Try
+            Files.XCopy(txtWatch.Text, txtBackup.Text, Not Filter.Flag, True, ProgressBar1, XErrors)
+        Catch ex As Exception
+            XErrors.Add(ex.Message)
+        End Try
         lstLog.Items.AddRange(XErrors.ToArray())
     End Sub
 

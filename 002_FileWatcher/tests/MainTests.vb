@@ -101,6 +101,7 @@ Public Class MainTests
         Dim Copy As String = Write("sub/a.txt", "new")
         Dim Temp As String = Write("sub/b.tmp", "temp")
         Assert.True(WaitFor(Function() File.Exists(Copy) AndAlso File.ReadAllText(Copy) = "new"))
+        Assert.Equal(Backup, Main.txtBackup.Text)
         Write("sub/a.txt", "changed")
         Assert.True(WaitFor(Function() File.ReadAllText(Copy) = "changed"))
 
@@ -136,6 +137,16 @@ Public Class MainTests
         Assert.Equal(1, Main.lstLog.Items.Count)
         Assert.Equal(4, Main.ProgressBar1.Maximum)
         Assert.Equal(4, Main.ProgressBar1.Value)
+    End Sub
+
+    <Fact>
+    Public Sub BackupNowWithAMissingWatchFolderListsTheError()
+        Open()
+        Main.txtWatch.Text = Path.Combine(Watched, "missing")
+        Click(Main.btnBackup)
+        ' One line from reading its subfolders, one from the exception that ended the copy.
+        Assert.Equal(2, Main.lstLog.Items.Count)
+        Assert.True(Main.Visible)
     End Sub
 
     <Fact>
