@@ -296,7 +296,8 @@ Public Class BigNumber
 
     ''' <summary>
     ''' Refines the quotient one place at a time: whole places first, then one decimal digit per
-    ''' pass. It stops when a pass adds nothing or MAX_DIVIDE_CUTOFF decimal places are used.
+    ''' pass. A pass that adds nothing is a zero digit unless the quotient is already exact. It
+    ''' stops when it is exact or MAX_DIVIDE_CUTOFF decimal places are used.
     ''' </summary>
     Public Function DivideNumbers(ByVal Num1 As String, ByVal Num2 As String, Optional ByRef MaxCutOffReached As Boolean = False) As String
         'remove all negatives.
@@ -340,7 +341,7 @@ Public Class BigNumber
                 LastSeed = "0.1"
                 blnHasDP = True
                 GoTo BeginDP
-            ElseIf (SeedNum = PrevSeed And blnHasDP = True) Or (blnIsLess = True And blnHasDP = True) Then 'Same answer new digit added.
+            ElseIf (SeedNum = PrevSeed And blnHasDP = True AndAlso Not IsGreater(Num1, MultiplyNumbers(Num2, SeedNum))) Or (blnIsLess = True And blnHasDP = True) Then 'Same answer new digit added.
                 Return strNegativeCheck & SeedNum
             ElseIf blnHasDP = True Then
                 GoTo DecimalPoint
@@ -621,10 +622,10 @@ BeginDP:
         Dim strSmallTest As String
         strMultiplyer = MultiplierBase
 
-        ' Starts the multiplier near the right magnitude. For a 5-digit Num1 and a 2-digit Num2,
-        ' "1" becomes "100".
-        If Num1.Length > Num2.Length And bPadNum = True Then
-            strMultiplyer = strMultiplyer & StrDup(Num1.Length - Num2.Length - 1, "0")
+        ' Starts the multiplier near the right magnitude. For 5 whole digits in Num1 and 2 in Num2,
+        ' "1" becomes "100"; digits after a point are not counted.
+        If CountLeftOfDecimal(Num1) > CountLeftOfDecimal(Num2) And bPadNum = True Then
+            strMultiplyer = strMultiplyer & StrDup(CInt(CountLeftOfDecimal(Num1) - CountLeftOfDecimal(Num2) - 1), "0")
         End If
         ' An empty seed compares below "0", so the first call adopts the starting multiplier as
         ' its step size; later calls keep the step passed in.
@@ -733,9 +734,10 @@ BeginDP:
 
     Private Function FormatDecimalMultipliction(ByVal Product As String, ByVal dp1 As Long, ByVal dp2 As Long) As String
         Try
-            ' When the product has fewer digits than dp1 + dp2, Insert throws and "0." is returned
-            ' instead.
-            FormatDecimalMultipliction = Product.Replace(".", "").Insert(Product.Length - (dp1 + dp2), ".")
+            ' A product with fewer digits than dp1 + dp2 is padded with zeros first, so 0.1 × 0.1
+            ' gives ".01".
+            Product = Product.Replace(".", "").PadLeft(dp1 + dp2, "0")
+            FormatDecimalMultipliction = Product.Insert(Product.Length - (dp1 + dp2), ".")
         Catch
             FormatDecimalMultipliction = "0."
         End Try

@@ -212,8 +212,8 @@ Public Class CopiousDigitus
                 ElseIf LastOper = BigNumber.Operations.Division Then
                     ' Operands under 20 characters fit in Decimal, which holds 28 to 29
                     ' significant digits, so the quick path is used and longer ones go to
-                    ' BigNumber. A zero divisor throws here and the empty Catch leaves the display
-                    ' and operands as they were.
+                    ' BigNumber. A zero divisor throws here, and the Catch shows the error and starts
+                    ' over.
                     If Num1.Length < 20 And Num2.Length < 20 Then
                         txtResult.Text = CStr(CDec(Num1) / CDec(Num2))
                     Else
@@ -222,10 +222,10 @@ Public Class CopiousDigitus
                 ElseIf LastOper = BigNumber.Operations.Exponent Then
                     If IsNegative(Num2) Then
                         txtResult.Text = "Negative exponents not handled"
-                        DoClear(False)
+                        DoClear(False) : Exit Sub
                     ElseIf Num2.IndexOf(".") > -1 Then
                         txtResult.Text = "Decimal exponents not handled"
-                        DoClear(False)
+                        DoClear(False) : Exit Sub
                     Else
                         txtResult.Text = bm.RaiseToPower(Num1, Num2)
                     End If
@@ -253,7 +253,9 @@ Public Class CopiousDigitus
                     DoClear(False)
                 End If
             End If
-        Catch
+        Catch ex As Exception
+            txtResult.Text = ex.Message
+            DoClear(False) : Exit Sub
         End Try
         LastClicked = LBPressed.lpbOperator
         LastOper = Oper
@@ -438,7 +440,7 @@ Public Class CopiousDigitus
             End If
 
         Catch ex As Exception
-            txtTextResult.Text = "0"
+            txtTextResult.Text = "Error"
         End Try
     End Sub
 
@@ -477,7 +479,7 @@ Public Class CopiousDigitus
             End If
 
         Catch ex As Exception
-            txtTextResult.Text = "0"
+            txtTextResult.Text = "Error"
         End Try
     End Sub
 
@@ -488,7 +490,7 @@ Public Class CopiousDigitus
         Try
             txtTextResult.Text = IfComma(bm.MultiplyNumbers(txtLOperand.Text, txtROperand.Text))
         Catch ex As Exception
-            txtTextResult.Text = "0"
+            txtTextResult.Text = "Error"
         End Try
     End Sub
 
@@ -499,7 +501,7 @@ Public Class CopiousDigitus
         Try
             txtTextResult.Text = IfComma(bm.DivideNumbers(txtLOperand.Text, txtROperand.Text, False))
         Catch ex As Exception
-            txtTextResult.Text = "0"
+            txtTextResult.Text = "Error"
         End Try
     End Sub
 
@@ -516,7 +518,7 @@ Public Class CopiousDigitus
                 txtTextResult.Text = IfComma(bm.RaiseToPower(txtLOperand.Text, txtROperand.Text))
             End If
         Catch ex As Exception
-            txtTextResult.Text = "0"
+            txtTextResult.Text = "Error"
         End Try
     End Sub
 

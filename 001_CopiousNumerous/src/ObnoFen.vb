@@ -162,7 +162,7 @@ Public Class IOBitReader
     Public Function ReadBits(ByVal NumberOfBits As Int64, Optional ByVal BitSeekPos As Int64 = -1, Optional ByVal SeekPosOffset As SeekOrigin = SeekOrigin.Begin) As System.Collections.BitArray
         If Not FSReady Then Exit Function
 
-        If BitSeekPos > -1 Then SeekBit(BitSeekPos, SeekOrigin.Begin)
+        If BitSeekPos > -1 Then SeekBit(BitSeekPos, SeekPosOffset)
         Try
 
             Dim BA As New System.Collections.BitArray(NumberOfBits)
@@ -184,7 +184,7 @@ Public Class IOBitReader
     Public Function ReadBits(ByVal NumberOfBits As Integer, Optional ByVal BitSeekPos As Int64 = -1, Optional ByVal SeekPosOffset As SeekOrigin = SeekOrigin.Begin) As BitArrayContinuous
         If Not FSReady Then Exit Function
 
-        If BitSeekPos > -1 Then SeekBit(BitSeekPos, SeekOrigin.Begin)
+        If BitSeekPos > -1 Then SeekBit(BitSeekPos, SeekPosOffset)
         Try
 
             Dim BA As New BitArrayContinuous(NumberOfBits)

@@ -18,6 +18,8 @@ Public Class BigNumberTests
     Public Sub MultipliesWithSignsAndDecimals()
         Assert.Equal("-12193263113702179522496570642237463801111263526900", Numbers.MultiplyNumbers("-123456789012345678901234567890", "98765432109876543210"))
         Assert.Equal("-3.75", Numbers.MultiplyNumbers("1.5", "-2.5"))
+        ' Fewer digits than decimal places.
+        Assert.Equal(".01", Numbers.MultiplyNumbers("0.1", "0.1"))
     End Sub
 
     <Fact>
@@ -25,6 +27,9 @@ Public Class BigNumberTests
         Assert.Equal("24691357802469135780246913578", Numbers.DivideNumbers("123456789012345678901234567890", "5"))
         Assert.Equal("-2.5", Numbers.DivideNumbers("-10", "4"))
         Assert.Equal("0", Numbers.DivideNumbers("10", "0"))
+        ' Zero digits after the point, and a dividend with decimals.
+        Assert.Equal(".0025", Numbers.DivideNumbers("1", "400"))
+        Assert.Equal(".5", Numbers.DivideNumbers("1.5", "3"))
         Dim CutOff As Boolean
         Numbers.MAX_DIVIDE_CUTOFF = 5
         Assert.Equal("3.14285", Numbers.DivideNumbers("22", "7", CutOff))
