@@ -87,7 +87,7 @@ Public Class FileHelper
 
     ''' <summary>
     ''' Searches only SourceDir itself, one call per pattern, so a file matching two patterns is
-    ''' listed twice. Errors from the folder are not caught.
+    ''' listed twice. Errors from the folder are not caught here; XCopy logs them.
     ''' </summary>
     Public Function GetFiles(ByVal SourceDir As String, Optional ByVal bUseFilters As Boolean = True) As ArrayList
 
@@ -320,7 +320,13 @@ Public Class FileHelper
         'Loop Start
         '-----------------------------------
         For iCount = 0 To DirCol.Count - 1
-            FilesColl = GetFiles(DirCol(iCount), bUseFilter)
+            Try
+                FilesColl = GetFiles(DirCol(iCount), bUseFilter)
+            Catch ex As Exception
+                ' A folder that cannot be read is logged, and the copy goes on without its files.
+                If XErrors Is Nothing = False Then XErrors.Add(ex.Message)
+                FilesColl = New ArrayList
+            End Try
             Tmpstrg = ParseSubDirs(SourcePath, DirCol(iCount))
 
             If Tmpstrg.Length > 0 Then
@@ -361,6 +367,8 @@ Public Class FileHelper
         Next
 
         _XCopying = False
+        ' True once every folder has been gone through; what failed is in XErrors.
+        XCopy = True
 
     End Function
 End Class

@@ -19,6 +19,7 @@ Public Class ItemsValues
     Public Sub New(ByVal mItemList As ICollection, ByVal mValueList As ICollection)
         _Item = New ArrayList(mItemList)
         _Value = New ArrayList(mValueList)
+        _ID = ArrayList.Repeat("", _Item.Count)
     End Sub
 
     ''' <summary>

@@ -154,12 +154,14 @@ Public Class frmFilter
                 ' value gives the description. With no description, ".xyz" is shown as ".xyz .xyz
                 ' file".
                 Values = RootKey3.GetValue("", "")
+                RootKey3.Close()
 
                 RootKey2 = ParentKey.OpenSubKey(Values)
                 ' Extensions whose class key is missing are not listed and get no entry in
                 ' Extensions.
                 If RootKey2 IsNot Nothing Then
                     KeyName = KeyName & RootKey2.GetValue("", KeyNames(I) & " file")
+                    RootKey2.Close()
 
                     lstFileTypes.Items.Add(KeyName, True)
                     ReDim Preserve Extensions(Idx)

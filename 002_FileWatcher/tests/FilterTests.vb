@@ -88,6 +88,15 @@ Public Class FilterTests
         Assert.Equal(True, Filter.Value(0))
     End Sub
 
+    <Fact>
+    Public Sub ItemsValuesFromListsKeepsIdsInStep()
+        Dim Filter As New ItemsValues(New String() {".txt", ".doc"}, New Object() {True, False})
+        Assert.Equal(2, Filter.Add(".log", True, "log"))
+        Filter.RemoveAt(0)
+        Assert.Equal(".doc", Filter.Item(0))
+        Assert.Equal("log", Filter.ID(1))
+    End Sub
+
     ''' <summary>
     ''' Adds a pattern through Add Custom File Type, answering its input box.
     ''' </summary>

@@ -127,16 +127,18 @@ Public Class MainTests
     <Fact>
     Public Sub BackupNowCopiesTheTreeAndListsErrors()
         Open()
-        For Each Name As String In New String() {"a.txt", "sub/b.txt", "sub/deep/c.doc", "blocked/d.txt"}
+        For Each Name As String In New String() {"a.txt", "sub/b.txt", "sub/deep/c.doc", "blocked/d.txt", "gone/e.txt"}
             Write(Name, Name)
         Next
         ' A file where the backup needs a folder makes the one copy into it fail.
         File.WriteAllText(Path.Combine(Backup, "blocked"), "")
+        ' A folder removed while the backup runs, after its first file, can no longer be read.
+        Main.BeginInvoke(New MethodInvoker(Sub() Directory.Delete(Path.Combine(Watched, "gone"), True)))
         Click(Main.btnBackup)
         Assert.Equal("a.txt blocked sub/b.txt sub/deep/c.doc", FileHelperTests.Listed(Backup))
-        Assert.Equal(1, Main.lstLog.Items.Count)
-        Assert.Equal(4, Main.ProgressBar1.Maximum)
-        Assert.Equal(4, Main.ProgressBar1.Value)
+        Assert.Equal(2, Main.lstLog.Items.Count)
+        Assert.Equal(5, Main.ProgressBar1.Maximum)
+        Assert.Equal(5, Main.ProgressBar1.Value)
     End Sub
 
     <Fact>
@@ -144,7 +146,7 @@ Public Class MainTests
         Open()
         Main.txtWatch.Text = Path.Combine(Watched, "missing")
         Click(Main.btnBackup)
-        ' One line from reading its subfolders, one from the exception that ended the copy.
+        ' One line from reading its subfolders, one from reading its files.
         Assert.Equal(2, Main.lstLog.Items.Count)
         Assert.True(Main.Visible)
     End Sub
