@@ -65,15 +65,14 @@ Public Class CopiousDigitus
 
     Private Sub DigitPressed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnZero.Click, btnSeven.Click, btnSix.Click, btnNine.Click, btnOne.Click, btnThree.Click, btnTwo.Click, btnFour.Click, btnFive.Click, btnEight.Click
 
-        ' Text is read through reflection, so any sender with a Text property works; each button's
-        ' text is its digit.
-        Dim swap As String = sender.GetType().GetProperty("Text").GetValue(sender, Nothing)
+        ' Each button's text is its digit.
+        Dim digit As String = sender.Text
 
         If Not bROperand Then
 
-            Num1 = Num1 & swap
+            Num1 = Num1 & digit
         Else
-            Num2 = Num2 & swap
+            Num2 = Num2 & digit
         End If
 
         txtResult.Text = CurrentNum
@@ -120,7 +119,7 @@ Public Class CopiousDigitus
     Private Sub OperatorPressed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDivide.Click, btnAdd.Click, btnExponent.Click, btnMinus.Click, btnMultiply.Click, btnEqual.Click
 
         Dim buttext As String
-        buttext = CStr(sender.GetType().GetProperty("Text").GetValue(sender, Nothing))
+        buttext = sender.Text
 
         Dim strEqual As String
         strEqual = buttext
@@ -271,12 +270,10 @@ Public Class CopiousDigitus
     End Sub
 
     Private Sub btnPlusMinus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPlusMinus.Click
-        Dim temp As String
         If IsNegative(CurrentNum) Then
             CurrentNum = CurrentNum.Substring(1) 'Remove the negative
         Else
-            temp = CurrentNum 'Make Negative
-            CurrentNum = "-" & temp
+            CurrentNum = "-" & CurrentNum 'Make Negative
         End If
         ' Counted as a number so that a following operator still moves on to the next operand.
         LastClicked = LBPressed.lbpNumber
@@ -540,14 +537,14 @@ Public Class CopiousDigitus
     End Sub
 
     Private Sub txtOperand_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtLOperand.KeyPress, txtROperand.KeyPress
-        Dim currentText As String = CStr(sender.GetType().GetProperty("Text").GetValue(sender, Nothing))
+        Dim currentText As String = sender.Text
 
         ' Char.IsNumber also accepts digits from other scripts and numeric symbols such as
         ' fractions, not only 0 to 9.
         If Char.IsNumber(e.KeyChar) Then
         Else
-            ' Character 8 is Backspace, which is let through so editing still works.
-            If Asc(e.KeyChar) <> CShort(8) Then
+            ' Backspace is let through so editing still works.
+            If e.KeyChar <> ControlChars.Back Then
                 If e.KeyChar = "." And InStr(currentText, ".") = 0 Then
                 Else
                     ' A minus is never inserted at the caret: it is put once at the start with the
@@ -557,8 +554,8 @@ Public Class CopiousDigitus
                             e.Handled = True
                         Else
                             Try
-                                sender.GetType().GetProperty("Text").SetValue(sender, "-" & currentText, Nothing)
-                                sender.GetType().GetProperty("SelectionStart").SetValue(sender, 1, Nothing)
+                                sender.Text = "-" & currentText
+                                sender.SelectionStart = 1
                             Catch
                             End Try
                         End If

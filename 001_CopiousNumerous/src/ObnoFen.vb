@@ -84,23 +84,22 @@ Public Class IOBitReader
     Public Function SeekBit(ByVal SeekPos As Int64, ByVal SeekOffset As SeekOrigin) As Int64
         If FSReady Then
 
-            Dim JSBP As Int64
+            Dim SeekBytePos As Int64
 
             'Ok, I want to masively bit shift into position.
             ' I will move to the byte that holds the bit, drop the cached byte so ReadBit reads
             ' this one, then determine where in my bit shift stream I belong.
-            JSBP = Int(SeekPos / 8)
-            FileStream.Seek(JSBP, SeekOffset)
+            SeekBytePos = Int(SeekPos / 8)
+            FileStream.Seek(SeekBytePos, SeekOffset)
             _BytePosition = FileStream.Position
             mLastBytePosRead = -1
 
-            _BitRank = SeekPos - JSBP * 8
+            _BitRank = SeekPos - SeekBytePos * 8
             ' The rank counts from the 1 bit, so the 128-to-1 order mirrors it (Xor 7 is 7 - rank).
             If BitReadType = BitReadOrder.bro128to1 Then _BitRank = _BitRank Xor 7
-            ' 0, 1 and 2 are SeekOrigin Begin, Current and End.
-            If SeekOffset = 0 Then _BitPosition = SeekPos
-            If SeekOffset = 1 Then _BitPosition = _BitPosition + SeekPos
-            If SeekOffset = 2 Then _BitPosition = FileStream.Length - 1 + SeekPos
+            If SeekOffset = SeekOrigin.Begin Then _BitPosition = SeekPos
+            If SeekOffset = SeekOrigin.Current Then _BitPosition = _BitPosition + SeekPos
+            If SeekOffset = SeekOrigin.End Then _BitPosition = FileStream.Length - 1 + SeekPos
 
         End If
     End Function
@@ -128,7 +127,7 @@ Public Class IOBitReader
 
         ' The rank is taken before advancing, so this call returns the bit at the old rank. With
         ' AdvanceBitPos False nothing moves, and the next call reads the same bit again.
-        Dim JSBP As Integer = _BitRank
+        Dim RankRead As Integer = _BitRank
         _BitPosition += IIf(AdvanceBitPos, 1, 0)
         ' A BitArray built from a byte puts the 1-bit at index 0, so this order reads index 7
         ' (128) down to 0.
@@ -151,7 +150,7 @@ Public Class IOBitReader
             End If
         End If
 
-        ReadBit = BS(JSBP)
+        ReadBit = BS(RankRead)
 
     End Function
 
@@ -272,13 +271,11 @@ Public Class BitArrayContinuous
     Public Sub New(ByVal vbBitArray As System.Collections.BitArray)
         Bits = New System.Collections.BitArray(vbBitArray.Length)
         Dim wi As Integer = 8
-        Dim BitString As String
         Dim k As Long
         Dim l As Long
         For l = 0 To vbBitArray.Length - 1 Step wi
             For k = 0 To wi - 1
                 Bits(l + k) = vbBitArray(l + (wi - 1) - k)
-                BitString &= IIf(vbBitArray(l + (wi - 1) - k), "1", "0")
             Next
         Next
         Exposed = Bits
