@@ -147,9 +147,7 @@ Public Class FileHelper
     ''' </summary>
     Public Overridable Function StrWildCard(ByVal Strg As String, ByVal Pattern As String, Optional ByVal Include As Boolean = True) As Boolean
 
-        Dim CaseSensitive As Boolean = True
-
-        If CaseSensitive = (UCase(Strg) Like UCase(Pattern)) Then
+        If UCase(Strg) Like UCase(Pattern) Then
             StrWildCard = Include
         Else
             Return False
@@ -177,8 +175,7 @@ Public Class FileHelper
                     End Try
                 End If
 
-                Dim CaseSensitive As Boolean = True
-                If CaseSensitive = (UCase(Strg) Like UCase(Patterns(B))) Then
+                If UCase(Strg) Like UCase(Patterns(B)) Then
 
                     If Include Is Nothing Then
                         Return True

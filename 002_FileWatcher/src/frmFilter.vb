@@ -89,18 +89,16 @@ Public Class frmFilter
         Dim Idx As Integer
         Dim TempArray As New ArrayList
         Dim TempICollection As New ItemsValues
-        Dim NewExt As String
-        NewExt = Ext
         Try
             ' The new item is checked in the top list and unchecked in the bottom one, keeping the
             ' lists complementary.
-            Idx = lstFileTypes.Items.Add(NewExt, True)
-            lstFileTypeNot.Items.Add(NewExt)
+            Idx = lstFileTypes.Items.Add(Ext, True)
+            lstFileTypeNot.Items.Add(Ext)
             TempArray.AddRange(Extensions)
             ' Both lists are sorted, so Idx is the sorted position rather than the end. Inserting
             ' there keeps Extensions(i) matching list item i, which ShowCheckedItems and btnOK
             ' index by.
-            TempArray.Insert(Idx, NewExt)
+            TempArray.Insert(Idx, Ext)
             TempICollection.AddRange(TempArray)
             Extensions = Nothing
             Extensions = TempICollection.ItemsToStringArray()
@@ -222,8 +220,6 @@ Public Class frmFilter
 
     Private Sub btnAddCustom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddCustom.Click
         Dim response As String = "Enter a file type or pattern.  Wildcards can be used. (i.e. ms*.exe)"
-        Dim TempArray As New ArrayList
-        Dim TempICollection As New ItemsValues
         Try
             Dim MyInput As String = InputBox(response, "Custom File Types")
             ' InputBox returns an empty string on Cancel, so Cancel adds nothing.
